@@ -30,6 +30,12 @@ Public Class Form1
         splash = New SplashForm(kSplashUpdateInterval_ms)
         System.Windows.Forms.Application.Run(splash)
     End Sub
+    'Closes the splash on its own thread, so Form1 paints again; once closed, it does nothing.
+    Private Shared Sub CloseSplash()
+        If splash Is Nothing Then Exit Sub
+        splash.Invoke(New MethodInvoker(AddressOf splash.Close))
+        splash = Nothing
+    End Sub
     Private Sub SerialPort1_DataReceived(ByVal sender As Object, ByVal e As System.IO.Ports.SerialDataReceivedEventArgs) Handles SerialPort1.DataReceived
         If (e.EventType = System.IO.Ports.SerialData.Chars) Then
             ' DataReceived is raised off the UI thread; each Chars event starts its own background
