@@ -15,6 +15,8 @@ Public Class Form1
     Private Form As Form2 = New Form2
     Private write As Boolean = True
     Private thRec As System.Threading.Thread
+    ' The text that ReceiveData hands from its reader thread to Update_Text.
+    Private dtrcv As String
     'Constants for splash screen - not changeable by user
     Private Const kSplashUpdateInterval_ms As Integer = 200
     Private Const kMinAmountOfSplashTime_ms As Integer = 3000
@@ -135,7 +137,6 @@ Public Class Form1
         RemoveHandler SerialPort1.DataReceived, AddressOf SerialPort1_DataReceived
         SerialPort1.Close()
         SerialPort1.Dispose()
-        System.Windows.Forms.Application.Exit()
     End Sub
 
 
