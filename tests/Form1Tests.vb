@@ -23,6 +23,7 @@ Public Class Form1Tests
     Public Sub Dispose() Implements IDisposable.Dispose
         peer.Kill()
         peer.WaitForExit()
+        File.Delete(Port)
         Directory.SetCurrentDirectory(oldDirectory)
     End Sub
 
