@@ -55,7 +55,8 @@ Public Class Form1Tests
         Return timer
     End Function
 
-    Private Sub Connect()
+    Private Sub Connect(ByVal portName As String)
+        form.SerialPort1.PortName = portName
         Using Answering()
             form.MenuItem2.PerformClick()
         End Using
@@ -119,11 +120,10 @@ Public Class Form1Tests
 
     <Fact>
     Public Sub ConnectOpensThePortAndLocksTheSettings()
-        Connect()   ' the designer's COM5, which is not there
+        Connect("COM5")   ' not there
         Assert.Equal(1, boxes)
         Assert.Equal({True, True, True}, Menus())
-        form.SerialPort1.PortName = Port
-        Connect()
+        Connect(Port)
         Assert.Equal(2, boxes)
         Assert.True(form.SerialPort1.IsOpen)
         Assert.Equal({False, False, True}, Menus())
@@ -131,8 +131,7 @@ Public Class Form1Tests
 
     <Fact>
     Public Sub DisconnectClosesThePortAndTurnsTheMenusBack()
-        form.SerialPort1.PortName = Port
-        Connect()
+        Connect(Port)
         form.MenuItem3.PerformClick()
         Assert.False(form.SerialPort1.IsOpen)
         Assert.Equal({True, True, False}, Menus())
@@ -140,8 +139,7 @@ Public Class Form1Tests
 
     <Fact>
     Public Sub KeysTypedInText2GoToThePeer()
-        form.SerialPort1.PortName = Port
-        Connect()
+        Connect(Port)
         Dim onKeyPress = GetType(Control).GetMethod("OnKeyPress", BindingFlags.NonPublic Or BindingFlags.Instance)
         For Each key In "hi"
             onKeyPress.Invoke(form.Text2, {New KeyPressEventArgs(key)})
@@ -153,8 +151,7 @@ Public Class Form1Tests
 
     <Fact>
     Public Sub TextFromThePeerIsAppendedToText1()
-        form.SerialPort1.PortName = Port
-        Connect()
+        Connect(Port)
         ' A window handle, as when shown: the reader thread then hands the text over through Invoke.
         Assert.NotEqual(IntPtr.Zero, form.Text1.Handle)
         ' Mono never raises DataReceived on Linux: raise it as the port would, once the bytes are in.
@@ -172,8 +169,7 @@ Public Class Form1Tests
 
     <Fact>
     Public Sub ExitClosesThePortAndEndsTheMessageLoop()
-        form.SerialPort1.PortName = Port
-        Connect()
+        Connect(Port)
         Using timer As New Timer With {.Interval = 100}
             AddHandler timer.Tick, Sub() form.MenuItem4.PerformClick()
             timer.Start()
