@@ -217,23 +217,24 @@ Public Class Form1
                 Form.ComboBox5.SelectedIndex = CType(Reader.ReadLine(), Integer) 'combo5
                 Form.ComboBox6.SelectedIndex = CType(Reader.ReadLine(), Integer) 'combo6
 
+            Catch ex As ArgumentOutOfRangeException
+                ' An index beyond its list, as of a port since removed, leaves that choice and the
+                ' ones after it unset.
             Finally
-
+                Reader.Close()
             End Try
-            Reader.Close()
         End If
 
         ' The splash runs its own message loop on a separate thread, and splash is only assigned
         ' once that thread has constructed SplashForm.
         Dim thStartSplash As New System.Threading.Thread(AddressOf StartSplash)
         thStartSplash.Start()
-        ' This wait must outlast SplashForm construction, because the loop below reads
-        ' splash.GetUpMilliseconds. Load blocks for at least 1500 ms, and then until the splash
-        ' has been up for 3000 ms.
+        ' Load blocks for at least 1500 ms, and then until the splash is built and has been up
+        ' for 3000 ms.
         System.Threading.Thread.Sleep(1500)
 
         'Show Splash for a minimum amount of time.
-        While splash.GetUpMilliseconds < kMinAmountOfSplashTime_ms
+        While splash Is Nothing OrElse splash.GetUpMilliseconds < kMinAmountOfSplashTime_ms
             System.Threading.Thread.Sleep(50) 'Wait a little to avoid thrashing your processor
         End While
         CloseSplash()

@@ -89,6 +89,14 @@ Public Class Form1Tests
     End Sub
 
     <Fact>
+    Public Sub StartWithASavedPortSinceRemovedStillShowsTheWindow()
+        File.WriteAllLines("settings.txt", {"99", "3", "3", "2", "1", "1"})
+        form.Show()
+        Assert.True(form.Visible)
+        Assert.Equal(-1, Dialog().ComboBox1.SelectedIndex)
+    End Sub
+
+    <Fact>
     Public Sub SettingsAppliesTheChoicesToThePortAndSavesThem()
         Dim index As Integer
         Using Answering(Sub(d)
