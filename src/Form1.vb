@@ -183,8 +183,8 @@ Public Class Form1
     End Sub
 
     Private Sub Text2_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles Text2.KeyPress
-        ' Each key is sent as it is pressed. Write throws if the port is not open.
-        SerialPort1.Write(e.KeyChar)
+        ' Each key is sent as it is pressed, while the port is open.
+        If SerialPort1.IsOpen Then SerialPort1.Write(e.KeyChar)
 
     End Sub
 

@@ -147,8 +147,9 @@ Public Class Form1Tests
 
     <Fact>
     Public Sub KeysTypedInText2GoToThePeer()
-        Connect(Port)
         Dim onKeyPress = GetType(Control).GetMethod("OnKeyPress", BindingFlags.NonPublic Or BindingFlags.Instance)
+        onKeyPress.Invoke(form.Text2, {New KeyPressEventArgs("x"c)})   ' not connected yet: not sent
+        Connect(Port)
         For Each key In "hi"
             onKeyPress.Invoke(form.Text2, {New KeyPressEventArgs(key)})
         Next
