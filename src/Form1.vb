@@ -17,6 +17,10 @@ Public Class Form1
     Private thRec As System.Threading.Thread
     ' The text that ReceiveData hands from its reader thread to Update_Text.
     Private dtrcv As String
+    ' Reader threads take this in turn, so each reads, decodes and appends its bytes alone.
+    Private ReadOnly receiveLock As New Object
+    ' Keeps the bytes of a UTF-8 character that one read splits from the next.
+    Private ReadOnly decoder As System.Text.Decoder = System.Text.Encoding.UTF8.GetDecoder()
     'Constants for splash screen - not changeable by user
     Private Const kSplashUpdateInterval_ms As Integer = 200
     Private Const kMinAmountOfSplashTime_ms As Integer = 3000
@@ -146,29 +150,32 @@ Public Class Form1
 
 
     Private Sub ReceiveData()
-        Dim sData As String = ""
-        Dim nBytes As Integer = SerialPort1.BytesToRead
-        Dim buff() As Byte
-        ' When BytesToRead is 0, New Byte(-1) gives an empty array and sData stays "".
-        buff = New Byte(nBytes - 1) {}
-        ' The byte Read below ignores this encoding. It applies to Write(Char) in Text2_KeyPress,
-        ' and only after the first receive.
-        SerialPort1.Encoding = System.Text.Encoding.GetEncoding(65001)
+        SyncLock receiveLock
+            Dim sData As String = ""
+            Dim nBytes As Integer = SerialPort1.BytesToRead
+            Dim buff() As Byte
+            ' When BytesToRead is 0, New Byte(-1) gives an empty array and sData stays "".
+            buff = New Byte(nBytes - 1) {}
+            ' The byte Read below ignores this encoding. It applies to Write(Char) in Text2_KeyPress,
+            ' and only after the first receive.
+            SerialPort1.Encoding = System.Text.Encoding.GetEncoding(65001)
 
-        Dim nBytesRead As Integer = SerialPort1.Read(buff, 0, nBytes)
+            Dim nBytesRead As Integer = SerialPort1.Read(buff, 0, nBytes)
 
-        ' Chr turns each byte into one character on its own, apart from the UTF-8 setting above.
-        For Each Bt As Byte In buff 'bytlari tek tek ascii degerlerine ceviriyor
-            sData = sData & Chr(Bt)
-        Next
-        ' Update_Text reads dtrcv on the UI thread, and Invoke waits until the append is done.
-        dtrcv = sData   'bu data 1 saniyede bir sıfırlanmıyor geçici degerlere saklanıyor yeni data gelince
-        System.Windows.Forms.Application.DoEvents()
-        If Text1.InvokeRequired Then
-            Text1.Invoke(New EventHandler(AddressOf Update_Text))
-        Else
-            Text1.Text = Text1.Text & dtrcv
-        End If
+            ' The bytes read are UTF-8, as sent; decoder holds back a character's first bytes until
+            ' the rest arrive.
+            Dim chars(decoder.GetCharCount(buff, 0, nBytesRead) - 1) As Char
+            decoder.GetChars(buff, 0, nBytesRead, chars, 0)
+            sData = New String(chars)
+            ' Update_Text reads dtrcv on the UI thread, and Invoke waits until the append is done.
+            dtrcv = sData   'bu data 1 saniyede bir sıfırlanmıyor geçici degerlere saklanıyor yeni data gelince
+            System.Windows.Forms.Application.DoEvents()
+            If Text1.InvokeRequired Then
+                Text1.Invoke(New EventHandler(AddressOf Update_Text))
+            Else
+                Text1.Text = Text1.Text & dtrcv
+            End If
+        End SyncLock
     End Sub
     Public Sub Update_Text(ByVal sender As Object, ByVal e As EventArgs)
         'update labels or whatever

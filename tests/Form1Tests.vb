@@ -166,14 +166,20 @@ Public Class Form1Tests
         ' Mono never raises DataReceived on Linux: raise it as the port would, once the bytes are in.
         Dim onDataReceived = GetType(SerialPort).GetMethod("OnDataReceived", BindingFlags.NonPublic Or BindingFlags.Instance, Nothing, {GetType(SerialDataReceivedEventArgs)}, Nothing)
         Dim chars = Activator.CreateInstance(GetType(SerialDataReceivedEventArgs), BindingFlags.NonPublic Or BindingFlags.Instance, Nothing, {SerialData.Chars}, Nothing)
-        For Each part In {"ab", "cd"}
-            peer.StandardInput.Write(part)
-            peer.StandardInput.Flush()
-            WaitFor(Function() form.SerialPort1.BytesToRead = 2)
-            onDataReceived.Invoke(form.SerialPort1, {chars})
-            WaitFor(Function() form.Text1.Text.EndsWith(part))
-        Next
-        Assert.Equal("abcd", form.Text1.Text)
+        Dim receive = Sub(bytes As Byte(), events As Integer, shown As String)
+                          peer.StandardInput.BaseStream.Write(bytes, 0, bytes.Length)
+                          peer.StandardInput.BaseStream.Flush()
+                          WaitFor(Function() form.SerialPort1.BytesToRead = bytes.Length)
+                          For i = 1 To events
+                              onDataReceived.Invoke(form.SerialPort1, {chars})
+                          Next
+                          WaitFor(Function() form.Text1.Text = shown)
+                      End Sub
+        ' "ab" and the first two of the three UTF-8 bytes of 你, met by two events at once, then its
+        ' last byte.
+        receive({&H61, &H62, &HE4, &HBD}, 2, "ab")
+        receive({&HA0}, 1, "ab你")
+        Assert.Equal("ab你", form.Text1.Text)
     End Sub
 
     <Fact>
