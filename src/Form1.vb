@@ -73,7 +73,7 @@ Public Class Form1
         Try
             ' Empty or non-numeric text throws here; assignments made before the failing line stay
             ' applied.
-            SerialPort1.PortName = CType(Form.ComboBox1.Text, String)
+            SerialPort1.PortName = Form.ComboBox1.Text
             SerialPort1.BaudRate = CType(Form.ComboBox2.Text, Integer)
             SerialPort1.DataBits = CType(Form.ComboBox3.Text, Integer)
             ' Parity and handshake are always None, whatever the dialog shows.
