@@ -158,7 +158,7 @@ Public Class Form1
             buff = New Byte(nBytes - 1) {}
             ' The byte Read below ignores this encoding. It applies to Write(Char) in Text2_KeyPress,
             ' and only after the first receive.
-            SerialPort1.Encoding = System.Text.Encoding.GetEncoding(65001)
+            SerialPort1.Encoding = System.Text.Encoding.UTF8
 
             Dim nBytesRead As Integer = SerialPort1.Read(buff, 0, nBytes)
 
