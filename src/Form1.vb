@@ -151,10 +151,9 @@ Public Class Form1
 
     Private Sub ReceiveData()
         SyncLock receiveLock
-            Dim sData As String = ""
             Dim nBytes As Integer = SerialPort1.BytesToRead
             Dim buff() As Byte
-            ' When BytesToRead is 0, New Byte(-1) gives an empty array and sData stays "".
+            ' When BytesToRead is 0, New Byte(-1) gives an empty array and dtrcv gets "".
             buff = New Byte(nBytes - 1) {}
             ' The byte Read below ignores this encoding. It applies to Write(Char) in Text2_KeyPress,
             ' and only after the first receive.
@@ -166,9 +165,8 @@ Public Class Form1
             ' the rest arrive.
             Dim chars(decoder.GetCharCount(buff, 0, nBytesRead) - 1) As Char
             decoder.GetChars(buff, 0, nBytesRead, chars, 0)
-            sData = New String(chars)
             ' Update_Text reads dtrcv on the UI thread, and Invoke waits until the append is done.
-            dtrcv = sData   'bu data 1 saniyede bir sıfırlanmıyor geçici degerlere saklanıyor yeni data gelince
+            dtrcv = New String(chars)   'bu data 1 saniyede bir sıfırlanmıyor geçici degerlere saklanıyor yeni data gelince
             System.Windows.Forms.Application.DoEvents()
             If Text1.InvokeRequired Then
                 Text1.Invoke(New EventHandler(AddressOf Update_Text))
